@@ -27,14 +27,14 @@ Partial Public Class Translation
         DVPhrasesExist.AllowNew = False
         DVPhrasesExist.AllowDelete = False
         DVPhrasesExist.AllowEdit = False
-
-        DataGridExisting.DataSource = DVPhrasesExist
+        DataGridExisting.ReadOnly = True
 
         ' The target view allows edits, so placeholders can be overwritten with real translations,
         ' but no rows can be added from the grid.
         DVPhrasesNew = New DataView(Terminology.ConceptTable, "", "Rubric", DataViewRowState.CurrentRows)
         DVPhrasesNew.AllowNew = False
-        DataGridNew.DataSource = DVPhrasesNew
+        AddHandler DVPhrasesExist.ListChanged, AddressOf Phrases_ListChanged
+        AddHandler DVPhrasesNew.ListChanged, AddressOf Phrases_ListChanged
 
         'to populate the combo boxes straight from the language table
         DVLanguages = New DataView(Terminology.LanguageTable, "", "Description", DataViewRowState.CurrentRows)
@@ -54,6 +54,9 @@ Partial Public Class Translation
         comboLanguageExist.ValueMember = "code"
         comboLanguageExist.SelectedIndex = comboLanguageExist.FindStringExact(DefaultLanguageString)
 
+        ' Bound once the combos have set the filters, so the grids start with the filtered rows.
+        DataGridExisting.DataSource = DVPhrasesExist
+        DataGridNew.DataSource = DVPhrasesNew
     End Sub
 
     ''' <summary>
@@ -66,6 +69,40 @@ Partial Public Class Translation
     Dim DefaultLanguageString As String
 
     Public Shared isDirty As Boolean
+    Dim MovingGrid As Boolean
+
+    ''' <summary>
+    ''' Mono's DataGrid fails on a view that gains rows while it shows none, keeps a stale row list
+    ''' and takes the focus, so a grid the user is not in lets go of its view before the view is
+    ''' reset or grows, and ShowGridRow gives it back. Attached before the grids are bound, so it
+    ''' runs first.
+    ''' </summary>
+    Private Sub Phrases_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+        Dim DG As DataGrid = DataGridExisting
+        If sender Is DVPhrasesNew Then DG = DataGridNew
+        If (e.ListChangedType = System.ComponentModel.ListChangedType.Reset Or e.ListChangedType = System.ComponentModel.ListChangedType.ItemAdded) And Not DG.ContainsFocus Then
+            DG.DataSource = Nothing
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Binds a grid to its view again and moves it to a row where the view has one. The grid takes
+    ''' the focus when it moves, so the control the user was in gets it back.
+    ''' </summary>
+    Private Sub ShowGridRow(ByVal DG As DataGrid, ByVal Row As Integer)
+        If Not DG.IsHandleCreated Then Exit Sub
+        Dim UserControl As Control = Me.ActiveControl
+        Dim DV As DataView = DVPhrasesNew
+        If DG Is DataGridExisting Then DV = DVPhrasesExist
+        DG.DataSource = Nothing
+        DG.DataSource = DV
+        If Row < DV.Count Then
+            MovingGrid = True
+            DG.CurrentRowIndex = Row
+            MovingGrid = False
+        End If
+        If Not UserControl Is Nothing Then UserControl.Focus()
+    End Sub
 
     ''' <summary>
     ''' Adds a placeholder to the target language only when no row with this language and concept
@@ -125,14 +162,15 @@ Partial Public Class Translation
         ' Index 0 is the first column of the language row. It has to hold the same code the
         ' Language column uses.
         DVPhrasesExist.RowFilter = "Language = '" & comboLanguageExist.SelectedItem(0) & "'"
+        ShowGridRow(DataGridExisting, 0)
     End Sub
 
     Private Sub comboLanguageNew_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles comboLanguageNew.SelectedIndexChanged
-        DataGridNew.CurrentRowIndex = 0
         'just filter 
         Dim newFilterLanguage As String = comboLanguageNew.SelectedItem(0)
         Dim languagePrimary(), languageNew() As String
         DVPhrasesNew.RowFilter = "Language = '" & newFilterLanguage & "'"
+        ShowGridRow(DataGridNew, 0)
         'if the default branch is currently selected, show the apply default translation button
         If Not comboLanguageExist.SelectedItem Is Nothing AndAlso Not comboLanguageNew.SelectedItem Is Nothing Then
             ' Only the part before "-" is compared, so "en-GB" and "en-US" count as the same
@@ -156,17 +194,16 @@ Partial Public Class Translation
             ' In a LIKE pattern "[*]" matches a literal asterisk, so this shows only placeholder
             ' rows. The filter switches even if the user declined the update.
             DVPhrasesNew.RowFilter = "Language = '" & comboLanguageNew.SelectedItem(0) & "' AND Rubric Like '[*]*'"
-            DataGridNew.CurrentRowIndex = 0
+            ShowGridRow(DataGridNew, 0)
         Else
             DVPhrasesNew.RowFilter = "Language = '" & comboLanguageNew.SelectedItem(0) & "'"
-            DataGridNew.CurrentRowIndex = 0
+            ShowGridRow(DataGridNew, 0)
         End If
     End Sub
 
     Private Sub DataGridNew_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridNew.CurrentCellChanged
-        ' The Focused check stops the grid moved below from raising its own event and syncing
-        ' back.
-        If radioSynch.Checked And DataGridNew.Focused Then
+        ' Only the grid the user moved syncs the other: the grid moved below does not sync back.
+        If radioSynch.Checked And DataGridNew.ContainsFocus And Not MovingGrid Then
             Dim ConceptID72 As Object = DataGridNew.Item(DataGridNew.CurrentRowIndex, 1)
             Dim rowFound As Integer
 
@@ -177,9 +214,9 @@ Partial Public Class Translation
 
             ' Find returns -1 when the concept has no row in the other language.
             If rowFound > -1 Then
-                DataGridExisting.CurrentRowIndex = rowFound
+                ShowGridRow(DataGridExisting, rowFound)
             Else
-                DataGridExisting.CurrentRowIndex = 0
+                ShowGridRow(DataGridExisting, 0)
                 Beep()
             End If
         End If
@@ -187,7 +224,7 @@ Partial Public Class Translation
 
     Private Sub DataGridExist_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridExisting.CurrentCellChanged
         ' Mirrors the handler above with the grids swapped.
-        If radioSynch.Checked And DataGridExisting.Focused Then
+        If radioSynch.Checked And DataGridExisting.ContainsFocus And Not MovingGrid Then
             Dim ConceptID72 As Object
             Dim rowFound As Integer
 
@@ -197,9 +234,9 @@ Partial Public Class Translation
             rowFound = DVPhrasesNew.Find(ConceptID72)
 
             If rowFound > -1 Then
-                DataGridNew.CurrentRowIndex = rowFound
+                ShowGridRow(DataGridNew, rowFound)
             Else
-                DataGridNew.CurrentRowIndex = 0
+                ShowGridRow(DataGridNew, 0)
                 Beep()
             End If
         End If
@@ -211,6 +248,8 @@ Partial Public Class Translation
     Private Sub radioNotSynch_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioNotSynch.CheckedChanged
         DVPhrasesExist.Sort = "Rubric"
         DVPhrasesNew.Sort = "Rubric"
+        ShowGridRow(DataGridExisting, 0)
+        ShowGridRow(DataGridNew, 0)
     End Sub
 
     Private Sub butSearchExisting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSearchExisting.Click
@@ -233,7 +272,6 @@ Partial Public Class Translation
                 filterString = Mid(filterString, 1, filterString.Length - 4)
                 filterString += ")"
                 DVPhrasesExist.RowFilter = filterString
-                DataGridNew.CurrentRowIndex = 0
             Else
                 ' With no match the current filter stays as it is.
                 Beep()
@@ -241,9 +279,10 @@ Partial Public Class Translation
             End If
 
             DVPhrasesExist.Sort = "Rubric"
+            ShowGridRow(DataGridExisting, 0)
         Else
             DVPhrasesExist.RowFilter = "Language = '" & comboLanguageExist.SelectedValue & "'"
-            DataGridNew.CurrentRowIndex = 0
+            ShowGridRow(DataGridExisting, 0)
         End If
     End Sub
 
@@ -264,16 +303,16 @@ Partial Public Class Translation
                 filterString = Mid(filterString, 1, filterString.Length - 4)
                 filterString += ")"
                 DVPhrasesNew.RowFilter = filterString
-                DataGridNew.CurrentRowIndex = 0
             Else
                 Beep()
                 Exit Sub
             End If
 
             DVPhrasesNew.Sort = "Rubric"
+            ShowGridRow(DataGridNew, 0)
         Else
             DVPhrasesNew.RowFilter = "Language = '" & comboLanguageNew.SelectedValue & "'"
-            DataGridNew.CurrentRowIndex = 0
+            ShowGridRow(DataGridNew, 0)
         End If
     End Sub
 
@@ -283,6 +322,7 @@ Partial Public Class Translation
             ' language filter.
             Me.AcceptButton = Nothing
             DVPhrasesExist.RowFilter = "Language = '" & comboLanguageExist.SelectedItem(0) & "'"
+            ShowGridRow(DataGridExisting, 0)
         Else
             Me.AcceptButton = butSearchExisting
         End If
@@ -293,6 +333,7 @@ Partial Public Class Translation
         If txtSearchNew.Text = "" Then
             Me.AcceptButton = Nothing
             DVPhrasesNew.RowFilter = "Language = '" & comboLanguageNew.SelectedItem(0) & "'"
+            ShowGridRow(DataGridNew, 0)
         Else
             Me.AcceptButton = butSearchNew
         End If
@@ -308,7 +349,7 @@ Partial Public Class Translation
             .Sort = "Rubric"
             ' Re-finds the same row after sorting so the selection does not jump. Column 0 is
             ' Rubric in both table styles.
-            DG.CurrentRowIndex = .Find(RubricText)
+            ShowGridRow(DG, .Find(RubricText))
         End With
     End Sub
 
@@ -319,7 +360,7 @@ Partial Public Class Translation
         ConceptID = DG(DG.CurrentRowIndex, 1)
         With CType(DG.DataSource, DataView)
             .Sort = "ConceptID"
-            DG.CurrentRowIndex = .Find(ConceptID)
+            ShowGridRow(DG, .Find(ConceptID))
         End With
     End Sub
 
@@ -372,6 +413,7 @@ Partial Public Class Translation
         If DataGridExisting.CurrentRowIndex > -1 Then
             Me.Cursor = Cursors.WaitCursor
             Me.TranslateSingleConcept(DataGridExisting(DataGridExisting.CurrentRowIndex, 1), DataGridExisting(DataGridExisting.CurrentRowIndex, 0))
+            ShowGridRow(DataGridNew, DataGridNew.CurrentRowIndex)
             isDirty = True
             Me.Cursor = Cursors.Default
         End If
