@@ -103,8 +103,9 @@ Public Class SharedTerminology
                 Dim PrimaryRubricRowIndex(0) As Object
                 PrimaryRubricRowIndex(0) = RowIndex(1)
                 ' PrimaryRubric is keyed on Id alone; column 1 of its row holds the language to
-                ' fall back to.
+                ' fall back to. A concept with no such row has no wording to show and gets no row.
                 crow = Data_set.Tables("PrimaryRubric").Rows.Find(PrimaryRubricRowIndex)
+                If crow Is Nothing Then Continue For
                 RowIndex(0) = crow(1)
                 crow = Data_set.Tables("Concept").Rows.Find(RowIndex)
                 If Not (crow Is Nothing) Then

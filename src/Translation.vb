@@ -159,6 +159,7 @@ Partial Public Class Translation
 
 
     Private Sub comboLanguageExisting_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles comboLanguageExist.SelectedIndexChanged
+        If comboLanguageExist.SelectedItem Is Nothing Then Exit Sub
         ' Index 0 is the first column of the language row. It has to hold the same code the
         ' Language column uses.
         DVPhrasesExist.RowFilter = "Language = '" & comboLanguageExist.SelectedItem(0) & "'"
@@ -166,6 +167,7 @@ Partial Public Class Translation
     End Sub
 
     Private Sub comboLanguageNew_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles comboLanguageNew.SelectedIndexChanged
+        If comboLanguageNew.SelectedItem Is Nothing Then Exit Sub
         'just filter 
         Dim newFilterLanguage As String = comboLanguageNew.SelectedItem(0)
         Dim languagePrimary(), languageNew() As String
@@ -259,9 +261,9 @@ Partial Public Class Translation
 
             filterString = "Language = '" & comboLanguageExist.SelectedValue & "' AND ("
 
-            ' Quotes are doubled to keep the LIKE literal intact. The matching IDs are then used
-            ' to build the view filter.
-            Rows = DVPhrasesExist.Table.Select(filterString & "Rubric LIKE '*" & txtSearchExist.Text.Replace("'", "''") & "*')")
+            ' Quotes are doubled and *, %, [ and ] put in brackets to keep the LIKE literal intact.
+            ' The matching IDs are then used to build the view filter.
+            Rows = DVPhrasesExist.Table.Select(filterString & "Rubric LIKE '*" & Regex.Replace(txtSearchExist.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "*')")
             If Rows.Length > 0 Then
                 Dim Row As DataRow
                 For Each Row In Rows
@@ -294,7 +296,7 @@ Partial Public Class Translation
             filterString = "Language = '" & comboLanguageNew.SelectedValue & "' AND ("
 
             ' Same approach as the existing-language search, applied to the target view.
-            Rows = DVPhrasesNew.Table.Select(filterString & "Rubric LIKE '*" & txtSearchNew.Text.Replace("'", "''") & "*')")
+            Rows = DVPhrasesNew.Table.Select(filterString & "Rubric LIKE '*" & Regex.Replace(txtSearchNew.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "*')")
             If Rows.Length > 0 Then
                 Dim Row As DataRow
                 For Each Row In Rows
@@ -321,7 +323,7 @@ Partial Public Class Translation
             ' Enter runs the search only while there is text. Clearing the box restores the full
             ' language filter.
             Me.AcceptButton = Nothing
-            DVPhrasesExist.RowFilter = "Language = '" & comboLanguageExist.SelectedItem(0) & "'"
+            DVPhrasesExist.RowFilter = "Language = '" & comboLanguageExist.SelectedValue & "'"
             ShowGridRow(DataGridExisting, 0)
         Else
             Me.AcceptButton = butSearchExisting
@@ -332,7 +334,7 @@ Partial Public Class Translation
     Private Sub txtSearchNew_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearchNew.TextChanged
         If txtSearchNew.Text = "" Then
             Me.AcceptButton = Nothing
-            DVPhrasesNew.RowFilter = "Language = '" & comboLanguageNew.SelectedItem(0) & "'"
+            DVPhrasesNew.RowFilter = "Language = '" & comboLanguageNew.SelectedValue & "'"
             ShowGridRow(DataGridNew, 0)
         Else
             Me.AcceptButton = butSearchNew

@@ -102,6 +102,12 @@ Public Class TranslationTests
         Assert.Equal("English/English", Languages)
         Assert.Equal(English, Left)
         Assert.Equal(English, Right)
+
+        Using Window As New Translation(New SharedTerminology("en"), "xx")
+            Assert.Null(Window.comboLanguageNew.SelectedItem)
+            Window.txtSearchNew.Text = "x"
+            Window.txtSearchNew.Text = ""
+        End Using
     End Sub
 
     <Fact>
@@ -205,6 +211,9 @@ Public Class TranslationTests
         Window.txtSearchExist.Text = "zz"
         Window.butSearchExisting.PerformClick()
         Assert.Equal({"*Douleur (fr)", "Cough"}, Listed(Window.DataGridExisting))
+        Window.txtSearchExist.Text = "*D"
+        Window.butSearchExisting.PerformClick()
+        Assert.Equal({"*Douleur (fr)"}, Listed(Window.DataGridExisting))
         Assert.Empty(Listed(Window.DataGridNew))
         Window.txtSearchExist.Text = ""
         Assert.Equal(English, Listed(Window.DataGridExisting))
@@ -216,6 +225,9 @@ Public Class TranslationTests
         Window.comboLanguageNew.SelectedValue = "fr"
         Window.txtSearchNew.Focus()
         Window.txtSearchNew.Text = "ou"
+        Window.butSearchNew.PerformClick()
+        Assert.Equal({"Douleur", "Toux"}, Listed(Window.DataGridNew))
+        Window.txtSearchNew.Text = "[x]"
         Window.butSearchNew.PerformClick()
         Assert.Equal({"Douleur", "Toux"}, Listed(Window.DataGridNew))
         Assert.Equal(English, Listed(Window.DataGridExisting))
@@ -301,6 +313,7 @@ Public Class TranslationTests
         Dim Terminology As New SharedTerminology("en")
         Dim Descriptions = Function() Terminology.GroupTable.Rows.Cast(Of DataRow)().Select(Function(Row) CStr(Row("Description"))).ToArray()
         Assert.Equal({"Fever", "Cough", "Headache", "*Douleur (fr)"}, Descriptions())
+        Terminology.GrouperIDTable.Rows.Add(104, 6)
         Terminology.PopulateGroupTable("fr")
         Assert.Equal({"Fièvre", "Toux", "*Headache (en)", "Douleur"}, Descriptions())
         Assert.Equal("*Headache (en)", Terminology.ConceptTable.Rows.Find(New Object() {"fr", 3})("Rubric"))
