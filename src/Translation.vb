@@ -174,7 +174,7 @@ Partial Public Class Translation
         DVPhrasesNew.RowFilter = "Language = '" & newFilterLanguage & "'"
         ShowGridRow(DataGridNew, 0)
         'if the default branch is currently selected, show the apply default translation button
-        If Not comboLanguageExist.SelectedItem Is Nothing AndAlso Not comboLanguageNew.SelectedItem Is Nothing Then
+        If Not comboLanguageExist.SelectedItem Is Nothing Then
             ' Only the part before "-" is compared, so "en-GB" and "en-US" count as the same
             ' language and show the single-term button.
             languagePrimary = comboLanguageExist.SelectedItem(0).split("-")
