@@ -206,13 +206,13 @@ Partial Public Class Translation
     Private Sub DataGridNew_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridNew.CurrentCellChanged
         ' Only the grid the user moved syncs the other: the grid moved below does not sync back.
         If radioSynch.Checked And DataGridNew.ContainsFocus And Not MovingGrid Then
-            Dim ConceptID72 As Object = DataGridNew.Item(DataGridNew.CurrentRowIndex, 1)
+            Dim ConceptID As Object = DataGridNew.Item(DataGridNew.CurrentRowIndex, 1)
             Dim rowFound As Integer
 
             ' DataView.Find searches on the sort key, so the sort must be ConceptID first. It
             ' stays that way until "No" is chosen.
             DVPhrasesExist.Sort = "ConceptID"
-            rowFound = DVPhrasesExist.Find(ConceptID72)
+            rowFound = DVPhrasesExist.Find(ConceptID)
 
             ' Find returns -1 when the concept has no row in the other language.
             If rowFound > -1 Then
@@ -227,13 +227,13 @@ Partial Public Class Translation
     Private Sub DataGridExist_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridExisting.CurrentCellChanged
         ' Mirrors the handler above with the grids swapped.
         If radioSynch.Checked And DataGridExisting.ContainsFocus And Not MovingGrid Then
-            Dim ConceptID72 As Object
+            Dim ConceptID As Object
             Dim rowFound As Integer
 
-            ConceptID72 = DataGridExisting.Item(DataGridExisting.CurrentRowIndex, 1)
+            ConceptID = DataGridExisting.Item(DataGridExisting.CurrentRowIndex, 1)
 
             DVPhrasesNew.Sort = "ConceptID"
-            rowFound = DVPhrasesNew.Find(ConceptID72)
+            rowFound = DVPhrasesNew.Find(ConceptID)
 
             If rowFound > -1 Then
                 ShowGridRow(DataGridNew, rowFound)
