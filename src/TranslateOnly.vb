@@ -9,8 +9,8 @@ Public Class TranslateOnly
         Default_language = "en"
         ' Loads the terminology and builds the English group list before the dialog opens.
         Terminology = New SharedTerminology(Default_language)
-        Dim uD As New Translation(Terminology, Default_language)
-        uD.ShowDialog()
+        Dim TranslationForm As New Translation(Terminology, Default_language)
+        TranslationForm.ShowDialog()
 
     End Sub
 
